@@ -13,13 +13,13 @@
 struct version {
     const char *name;
     uintptr_t count, pointer, counts[3], done;
-    uint8_t original[4];
+    uint8_t first[4], original[4];
     int shown;
 };
 
 static struct version versions[] = {
-    {"1.03", 0x529753, 0x529755, {0x8502E2, 0x8502FD, 0x85031B}, 0x532A4B, {0xE0, 0x05, 0x46, 0x01}, 0},
-    {"1.01", 0x529921, 0x529923, {0x84D212, 0x84D22D, 0x84D24B}, 0x532B6B, {0x38, 0xBF, 0x45, 0x01}, 0},
+    {"1.03", 0x529753, 0x529755, {0x8502E2, 0x8502FD, 0x85031B}, 0x532A4B, {0x68, 0x68, 0x40, 0x01}, {0xE0, 0x05, 0x46, 0x01}, 0},
+    {"1.01", 0x529921, 0x529923, {0x84D212, 0x84D22D, 0x84D24B}, 0x532B6B, {0x50, 0x28, 0x40, 0x01}, {0x38, 0xBF, 0x45, 0x01}, 0},
 };
 
 int main(void)
@@ -29,10 +29,9 @@ int main(void)
         perror("pes2013: mmap");
         return 1;
     }
-    memcpy((void *)0x529755, "\x68\x68\x40\x01", 4);
-    memcpy((void *)0x529923, "\x50\x28\x40\x01", 4);
     for (int v = 0; v < 2; v++) {
         *AT(versions[v].count) = 49;
+        memcpy((void *)versions[v].pointer, versions[v].first, 4);
         for (int i = 0; i < 3; i++) {
             *AT(versions[v].counts[i]) = 49;
             memcpy((void *)(versions[v].counts[i] + 2), versions[v].original, 4);
