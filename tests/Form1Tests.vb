@@ -59,7 +59,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub RemoveDropsSelectedStadiumAndKeepsOrder()
-        Dim form = Start("1,North Park" & vbCrLf & "7,Victoria Ground" & vbCrLf & "12,Eastgate Arena" & vbCrLf)
+        Dim form = Start(Stadiums)
         form.Button2.PerformClick()
         Assert.Equal(3, form.ListBox1.Items.Count)
         form.ListBox1.SelectedIndex = 1
@@ -69,7 +69,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub UpAndDownMoveSelectedStadiumAndSelectionFollows()
-        Dim form = Start("1,North Park" & vbCrLf & "7,Victoria Ground" & vbCrLf & "12,Eastgate Arena" & vbCrLf)
+        Dim form = Start(Stadiums)
         form.ListBox1.SelectedIndex = 2
         form.Button3.PerformClick()
         Assert.Equal({"1,North Park", "12,Eastgate Arena", "7,Victoria Ground"}, Entries(form.ListBox1))
