@@ -383,8 +383,8 @@ wini7last:
                 j = 0
                 While stringc = False
                     ' Every line but the last ends at a CR, and Seek(1) then skips the LF after
-                    ' it. The last line must also end with a CR, as files written by Button6_Click
-                    ' do, or ReadByte reads past the end of the stream.
+                    ' it. The last line ends at a CR, as in files written by Button6_Click, or at
+                    ' the end of the stream.
                     If i <> lines.Length Then
                         If stadiumsbreader.ReadByte() = 13 Then
                             stadiumsreader.Seek(1, SeekOrigin.Current)
@@ -398,7 +398,7 @@ wini7last:
                             j = (j + 1)
                         End If
                         'End check
-                    ElseIf stadiumsbreader.ReadByte() = 13 Then
+                    ElseIf stadiumsreader.Position = stadiumsreader.Length OrElse stadiumsbreader.ReadByte() = 13 Then
                         stringc = True
                     Else
                         stadiumsreader.Seek(-1, SeekOrigin.Current)
@@ -416,7 +416,7 @@ wini7last:
             stadiumsreader.Close()
         End If
 
-        ' stadiums.ini is parsed the same way, must exist and must follow the same CR rule. Its
+        ' stadiums.ini is parsed the same way, must exist and follows the same line end rule. Its
         ' entries fill ListBox2.
         lines = File.ReadAllLines("stadiums.ini")
         stadiumsreader = New FileStream("stadiums.ini", FileMode.Open)
@@ -435,7 +435,7 @@ wini7last:
                         j = (j + 1)
                     End If
                     'End check
-                ElseIf stadiumsbreader.ReadByte() = 13 Then
+                ElseIf stadiumsreader.Position = stadiumsreader.Length OrElse stadiumsbreader.ReadByte() = 13 Then
                     stringc = True
                 Else
                     stadiumsreader.Seek(-1, SeekOrigin.Current)
@@ -448,6 +448,8 @@ wini7last:
             ListBox2.Items.Add(enc.GetString(stringn))
             ReDim stringn(0 To 35)
         Next
+        stadiumsbreader.Close()
+        stadiumsreader.Close()
     End Sub
 
     'add stadium

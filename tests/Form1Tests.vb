@@ -12,11 +12,10 @@ Public Class Form1Tests
     ReadOnly folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     ReadOnly forms As New List(Of Form1)
 
-    Private Function Start(setup As String) As Form1
+    Private Function Start(setup As String, Optional stadiumsIni As String = Stadiums) As Form1
         Directory.CreateDirectory(folder)
         File.WriteAllText(Path.Combine(folder, "setup.ini"), setup)
-        ' Form1_Load leaves stadiums.ini open, so a second start in the same folder reads it as it is.
-        If Not File.Exists(Path.Combine(folder, "stadiums.ini")) Then File.WriteAllText(Path.Combine(folder, "stadiums.ini"), Stadiums)
+        File.WriteAllText(Path.Combine(folder, "stadiums.ini"), stadiumsIni)
         Directory.SetCurrentDirectory(folder)
         Dim form As New Form1
         forms.Add(form)
@@ -45,6 +44,9 @@ Public Class Form1Tests
         Assert.Equal({"12,Eastgate Arena", "1,North Park"}, Entries(form.ListBox1))
         Assert.Equal({"1,North Park", "7,Victoria Ground", "12,Eastgate Arena"}, Entries(form.ListBox2))
         Assert.Empty(Entries(Start("").ListBox1))
+        Dim unended = Start("7,Victoria Ground", "1,North Park" & vbCrLf & "12,Eastgate Arena")
+        Assert.Equal({"7,Victoria Ground"}, Entries(unended.ListBox1))
+        Assert.Equal({"1,North Park", "12,Eastgate Arena"}, Entries(unended.ListBox2))
     End Sub
 
     <Fact>
