@@ -1,4 +1,3 @@
-Imports System.Runtime.InteropServices
 ''' <summary>
 ''' Reads and writes the memory of the running process named by Form1.process3, through kernel32.
 ''' While no such process runs, a read gives 0 and a write does nothing.
