@@ -31,7 +31,7 @@ Public Class Form1
     Dim enc As New System.Text.UTF8Encoding
     Dim temp
     Dim temp2 As Integer
-    Public Shared process3 As String
+    Public Shared gameprocess As String
     ''' <summary>
     ''' Stadium numbers in ListBox1 order, one byte each, filled at the start of Button5_Click
     ''' before they are copied into the game's memory.
@@ -59,7 +59,7 @@ Public Class Form1
     ''' polling with no other exit.
     ''' </summary>
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        process3 = proccessname.Text
+        gameprocess = proccessname.Text
         ReDim stadiumlist(0 To ListBox1.Items.Count)
         ' Each item must begin with its number followed by a comma, as in the lines read from the
         ' .ini files.
@@ -81,7 +81,7 @@ Public Class Form1
         Next
         ' Starts the name typed in proccessname with ".exe" appended, "pes2013.exe" by default.
         ' The memory steps below run after this call.
-        Process.Start(process3 + ".exe")
+        Process.Start(gameprocess + ".exe")
         codedecompressed = False
         ' With rdb103 checked, the first address set is used; otherwise control jumps to label 101
         ' for the rdb101 addresses.

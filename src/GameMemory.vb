@@ -1,5 +1,5 @@
 ''' <summary>
-''' Reads and writes the memory of the running process named by Form1.process3, through kernel32.
+''' Reads and writes the memory of the running process named by Form1.gameprocess, through kernel32.
 ''' While no such process runs, a read gives 0 and a write does nothing.
 ''' </summary>
 Module GameMemory
@@ -10,7 +10,7 @@ Module GameMemory
     Private Declare Function CloseHandle Lib "kernel32" (hObject As IntPtr) As Boolean
 
     Private Function OpenGame() As IntPtr
-        Dim found = Process.GetProcessesByName(Form1.process3)
+        Dim found = Process.GetProcessesByName(Form1.gameprocess)
         If found.Length = 0 Then Return IntPtr.Zero
         Return OpenProcess(PROCESS_ALL_ACCESS, False, found(0).Id)
     End Function
