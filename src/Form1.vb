@@ -30,7 +30,6 @@ Public Class Form1
     Dim j As Integer
     Dim enc As New System.Text.UTF8Encoding
     Dim temp
-    Dim temp2 As Integer
     Public Shared gameprocess As String
     ''' <summary>
     ''' Stadium numbers in ListBox1 order, one byte each, filled at the start of Button5_Click
@@ -44,7 +43,6 @@ Public Class Form1
     ''' stadium number.
     ''' </summary>
     Dim idstad(0 To 2) As Byte
-    Dim ranint As Byte
     Dim id As Integer
     Private Sub Panel1_Paint(sender As Object, e As PaintEventArgs) Handles Panel1.Paint
 
@@ -71,8 +69,7 @@ Public Class Form1
                 stadiumlist(i) = idstad(0)
                 stadiumlist(i) = stadiumlist(i) - 48
             Else
-                ranint = (idstad(0) - 48) * 10 + (idstad(1) - 48)
-                stadiumlist(i) = ranint
+                stadiumlist(i) = (idstad(0) - 48) * 10 + (idstad(1) - 48)
             End If
             ReDim idstad(0 To 2)
         Next
@@ -492,11 +489,10 @@ wini7last:
         If ListBox1.SelectedIndex <> -1 Then
             ' Shifts each later item up one place, then drops the last slot. For A,B,C with B
             ' selected, this gives A,C,C and then A,C.
-            temp2 = ListBox1.Items.Count
-            For i = ListBox1.SelectedIndex To temp2 - 2
+            For i = ListBox1.SelectedIndex To ListBox1.Items.Count - 2
                 ListBox1.Items(i) = ListBox1.Items(i + 1)
             Next
-            ListBox1.Items.RemoveAt(temp2 - 1)
+            ListBox1.Items.RemoveAt(ListBox1.Items.Count - 1)
 
         End If
     End Sub
