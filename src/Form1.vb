@@ -225,7 +225,7 @@ Public Class Form1
             End If
         End While
         ' Jumps past the rdb101 block, so only one address set is ever patched per run.
-        GoTo wini7last
+        GoTo finished
 101:    While codedecompressed = False
             If ReadMemory(Of Byte)(&H529921) = 49 Then
                 ' Unlike the rdb103 branch, the count is written to this one address only before
@@ -358,7 +358,7 @@ Public Class Form1
                 codedecompressed = True
             End If
         End While
-wini7last:
+finished:
 
     End Sub
 
